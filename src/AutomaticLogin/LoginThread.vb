@@ -63,7 +63,7 @@ Class LoginThread
 
     ''' <summary>
     ''' The parent control is the Invoke target for DOM and dialog work. Later code also casts it to
-    ''' TelleVel, so it must be one.
+    ''' IxreTraToolbar, so it must be one.
     ''' </summary>
     Public Sub New(ByVal parent As Control, ByVal explorer As WebBrowserClass)
         MyBase.New(parent)
@@ -150,7 +150,7 @@ Class LoginThread
                     ' The signal is already consumed here. A page loaded while the user is logged
                     ' out and has declined the prompt is therefore never checked, even after a
                     ' later login, until a new signal arrives.
-                    If Not TelleVel.LoggedIn AndAlso Not s_AskForLogin Then
+                    If Not IxreTraToolbar.LoggedIn AndAlso Not s_AskForLogin Then
                         Continue While
                     End If
 
@@ -384,7 +384,7 @@ Class LoginThread
                 End If
 
                 ' The toolbar links are refreshed before the entries are persisted.
-                CType(m_Parent, TelleVel).SetAllLogLinks()
+                CType(m_Parent, IxreTraToolbar).SetAllLogLinks()
                 AutoLoginManager.Instance.SaveLoginInfo()
                 BaseMessageBox.Show("Login values Changed !", "IxreTra Toolbar")
             End If
@@ -544,12 +544,12 @@ Class LoginThread
 
                     ' Prompts, then ends this check. No filling or submit hooking happens for this
                     ' signal, even if the user logs in from the prompt.
-                    If Not TelleVel.LoggedIn AndAlso LoginThread.s_AskForLogin Then
+                    If Not IxreTraToolbar.LoggedIn AndAlso LoginThread.s_AskForLogin Then
                         m_Parent.Invoke(New ThreadStart(AddressOf PromptForLogin))
                         Return
                     End If
 
-                    If TelleVel.LoggedIn Then
+                    If IxreTraToolbar.LoggedIn Then
                         ListenToFormSubmit()
 
                         If (m_LoginForms.Count > 0) Then
@@ -610,7 +610,7 @@ Class LoginThread
 
         Dim requestForm As RequestForLoginForm = New RequestForLoginForm()
         If requestForm.ShowDialog() = DialogResult.OK Then
-            Dim toolbar As TelleVel = CType(m_Parent, TelleVel)
+            Dim toolbar As IxreTraToolbar = CType(m_Parent, IxreTraToolbar)
             toolbar.Login_Click(Nothing, Nothing)
             Return
         End If

@@ -122,6 +122,7 @@ Partial Class LoginForm
         Me.textEmail.Name = "textEmail"
         Me.textEmail.Size = New System.Drawing.Size(208, 20)
         Me.textEmail.TabIndex = 1
+        AddHandler Me.textEmail.MouseHover, New System.EventHandler(AddressOf Me.textEmail_MouseHover)
         '
         'timer1
         '

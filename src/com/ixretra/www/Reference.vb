@@ -328,4 +328,20 @@ Namespace com.ixretra.www
       End Get
     End Property
   End Class
+  
+  '''<remarks/>
+  <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.42")>  _
+  Public Delegate Sub LoginCompletedEventHandler(ByVal sender As Object, ByVal e As LoginCompletedEventArgs)
+  
+  '''<remarks/>
+  <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.42")>  _
+  Public Delegate Sub UpdateProfileCompletedEventHandler(ByVal sender As Object, ByVal e As UpdateProfileCompletedEventArgs)
+  
+  '''<remarks/>
+  <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.42")>  _
+  Public Delegate Sub UpdateHashCompletedEventHandler(ByVal sender As Object, ByVal e As UpdateHashCompletedEventArgs)
+  
+  '''<remarks/>
+  <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.42")>  _
+  Public Delegate Sub AddUserCompletedEventHandler(ByVal sender As Object, ByVal e As AddUserCompletedEventArgs)
 End Namespace
