@@ -136,17 +136,24 @@ Public Module Harness
     End Sub
 
     ''' <summary>
-    ''' A logged-out program with the settings at their defaults (but no welcome popup), and the
-    ''' stand-in browser with the toolbar opened on url.
+    ''' Forgets the answers and messages of the test before.
     ''' </summary>
-    Public Function OpenBrowser(Optional ByVal url As String = "") As BrowserForm
+    Public Sub Reset()
         SyncLock s_Watchers
             s_Watchers.Clear()
         End SyncLock
         Messages.Clear()
+    End Sub
+
+    ''' <summary>
+    ''' A logged-out program with the settings at their defaults (but no welcome popup), and the
+    ''' stand-in browser with the toolbar opened on url.
+    ''' </summary>
+    Public Function OpenBrowser(Optional ByVal url As String = "") As BrowserForm
         AutoLoginManager.Instance.Logout()
         GetType(IxreTraToolbar).GetField("s_LoggedIn", Hidden).SetValue(Nothing, False)
         ThreadType.GetField("s_AskForLogin", Hidden).SetValue(Nothing, True)
+        GetType(IxreTraToolbar).Assembly.GetType("IxreTra.Forms.Login.RequestForLoginForm").GetField("s_LastCreation", Hidden).SetValue(Nothing, DateTime.MinValue)
         LocalConfiguration.Current.RegistryShowPostLogin = 0
         LocalConfiguration.Current.RegistryConfirmLogout = 1
         LocalConfiguration.Current.RegistrySuggestLogin = 1

@@ -7,6 +7,9 @@ Imports IxreTra.Managers
 ''' The toolbar in the stand-in browser: start, accounts, login, logout and settings.
 ''' </summary>
 Public Class ToolbarTests
+    Public Sub New()
+        Reset()
+    End Sub
 
     <Fact>
     Public Sub StartShowsButtonsAndLogLinks()

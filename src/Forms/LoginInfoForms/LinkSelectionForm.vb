@@ -32,6 +32,17 @@ Partial Public Class LinkSelectionForm
     ''' <summary>
     ''' Seconds since the form last closed.
     ''' </summary>
+    ''' <summary>
+    ''' LoginThread asks from its worker thread: the dialog runs on the thread of the program's
+    ''' first window, when there is one.
+    ''' </summary>
+    Public Shadows Function ShowDialog() As DialogResult
+        If Application.OpenForms.Count > 0 AndAlso Application.OpenForms(0).InvokeRequired Then
+            Return CType(Application.OpenForms(0).Invoke(New Func(Of DialogResult)(AddressOf MyBase.ShowDialog)), DialogResult)
+        End If
+        Return MyBase.ShowDialog()
+    End Function
+
     Public ReadOnly Property Span() As Double
         Get
             Return (DateTime.Now - m_LastClosed).TotalSeconds
