@@ -1,7 +1,6 @@
 ' Test helpers: they drive the program's windows as a user would, run the service stand-in and
 ' write pages for the stand-in browser.
 Imports System.IO
-Imports System.Net
 Imports System.Reflection
 Imports System.Threading
 Imports Browser
@@ -17,26 +16,11 @@ Public Module Harness
     Public ReadOnly Pages As String = Path.Combine(Folder, "pages")
     ''' <summary>Texts of the BaseMessageBoxes that the user answered.</summary>
     Public ReadOnly Messages As New List(Of String)
-    Private s_Service As Process
     Private s_Watchers As New List(Of KeyValuePair(Of Type, Action(Of Form)))
     Private s_Handled As New HashSet(Of Form)
     Private s_Watcher As Thread
     Private ReadOnly ThreadType As Type = GetType(IxreTraToolbar).Assembly.GetType("IxreTra.AutomaticLogin.LoginThread")
     Private Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
-
-    ''' <summary>
-    ''' Starts the service stand-in once, and points the program's web requests at it.
-    ''' </summary>
-    Public Sub StartService()
-        If s_Service IsNot Nothing Then Return
-        Directory.CreateDirectory(Folder)
-        Dim port As Integer = 20000 + New Random().Next(20000)
-        Dim exe As String = Path.Combine(Path.GetDirectoryName(GetType(Harness).Assembly.Location), "Service.exe")
-        s_Service = Process.Start(New ProcessStartInfo("mono", """" & exe & """ " & port & " """ & Path.Combine(Folder, "users.xml") & """") With {.UseShellExecute = False})
-        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() s_Service.Kill()
-        WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & port)
-        Thread.Sleep(2000)
-    End Sub
 
     Public Function Page(ByVal url As String, ByVal body As String) As String
         Dim uri As New Uri(url)
@@ -186,6 +170,23 @@ Public Module Harness
                                  Click(f, "buttonLogin")
                              End Sub)
         ToolbarItem(b, "Login").PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' The next LoginForm gets a wrong password; its message is read, then the form is closed.
+    ''' </summary>
+    Public Sub WrongPasswordAtNextLogin(ByVal password As String)
+        Dim login As Form = Nothing
+        OnForm(Of LoginForm)(Sub(f)
+                                 login = f
+                                 Type(f, "textPassword", password)
+                                 Click(f, "buttonLogin")
+                             End Sub)
+        OnForm(Of BaseMessageBox)(Sub(m)
+                                      Messages.Add(Find(Of Label)(m, "labelTxt").Text)
+                                      Click(m, "buttonOK")
+                                      login.Close()
+                                  End Sub)
     End Sub
 
     ''' <summary>
