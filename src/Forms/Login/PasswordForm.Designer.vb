@@ -1,6 +1,6 @@
 Namespace Forms.Login
 Partial Class PasswordForm
-    Inherits StyledForms.BaseForm
+    Inherits WorkerDialog
 
 #Region "Windows Form Designer generated code"
 
@@ -55,7 +55,6 @@ Partial Class PasswordForm
         Me.Opacity = 0R
         Me.Text = "IxreTra Password"
         AddHandler Me.Shown, AddressOf Me.PasswordForm_Shown
-        AddHandler Me.FormClosed, AddressOf Me.PasswordForm_FormClosed
         Me.ResumeLayout(False)
         Me.PerformLayout()
     End Sub

@@ -1,6 +1,6 @@
 Namespace Forms.LoginInfoForms
 Partial Class LinkSelectionForm
-    Inherits StyledForms.BaseForm
+    Inherits WorkerDialog
 
 #Region "Windows Form Designer generated code"
 
@@ -54,7 +54,6 @@ Partial Class LinkSelectionForm
         Me.Name = "LinkSelectionForm"
         Me.Opacity = 0R
         Me.Text = "Select LogLink"
-        AddHandler Me.FormClosed, AddressOf Me.LinkSelectionForm_FormClosed
         Me.ResumeLayout(False)
         Me.PerformLayout()
     End Sub

@@ -6,15 +6,11 @@ Namespace Forms.LoginInfoForms
 ''' in the list given to Set, and LastSelected the login picked last.
 ''' </summary>
 Partial Public Class LinkSelectionForm
-    Inherits StyledForms.BaseForm
+    Inherits WorkerDialog
 
     Private m_Infos As New List(Of LoginInfo)
     Private m_LinkIndex As Integer = -1
     Private m_LastSelected As LoginInfo
-    ''' <summary>
-    ''' When the form last closed; MinValue before it was first shown.
-    ''' </summary>
-    Private m_LastClosed As DateTime = DateTime.MinValue
 
     Public Sub New()
         InitializeComponent()
@@ -28,26 +24,6 @@ Partial Public Class LinkSelectionForm
         Next
         listLinks.SelectedIndex = 0
     End Sub
-
-    ''' <summary>
-    ''' Seconds since the form last closed.
-    ''' </summary>
-    ''' <summary>
-    ''' LoginThread asks from its worker thread: the dialog runs on the thread of the program's
-    ''' first window, when there is one.
-    ''' </summary>
-    Public Shadows Function ShowDialog() As DialogResult
-        If Application.OpenForms.Count > 0 AndAlso Application.OpenForms(0).InvokeRequired Then
-            Return CType(Application.OpenForms(0).Invoke(New Func(Of DialogResult)(AddressOf MyBase.ShowDialog)), DialogResult)
-        End If
-        Return MyBase.ShowDialog()
-    End Function
-
-    Public ReadOnly Property Span() As Double
-        Get
-            Return (DateTime.Now - m_LastClosed).TotalSeconds
-        End Get
-    End Property
 
     Public ReadOnly Property LinkIndex() As Integer
         Get
@@ -69,10 +45,6 @@ Partial Public Class LinkSelectionForm
         m_LastSelected = m_Infos(m_LinkIndex)
         DialogResult = DialogResult.OK
         Close()
-    End Sub
-
-    Private Sub LinkSelectionForm_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
-        m_LastClosed = DateTime.Now
     End Sub
 End Class
 End Namespace
