@@ -56,13 +56,14 @@ Public Class RemoteStorage
         End Try
     End Function
 
-    Public Shared Sub ChangePassword(ByVal email As String, ByVal oldPass As String, ByVal newPass As String)
+    Public Shared Function ChangePassword(ByVal email As String, ByVal oldPass As String, ByVal newPass As String) As String
         Dim oldHashed As String = Encription.HashPassword(oldPass)
         Dim newHashed As String = Encription.HashPassword(newPass)
         Try
-            ' Any failure is swallowed, and the caller gets no result.
-            server.UpdateHash(email, oldHashed, newHashed)
+            ' The server's reply goes back to the caller, and a failure gives "error" as in Save.
+            Return server.UpdateHash(email, oldHashed, newHashed)
         Catch
+            Return "error"
         End Try
-    End Sub
+    End Function
 End Class

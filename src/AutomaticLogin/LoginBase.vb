@@ -69,6 +69,9 @@ Namespace AutomaticLogin
 			'Don't look for forms if there is no password element found
 			If inputs.Count <> 0 Then
 				'Add forms to the forms list
+				' Only this document's forms are classified below; m_FormsList also holds those of
+				' the documents searched before it.
+				Dim docForms As New List(Of InputsForm)()
 				For Each fe As Object In doc.getElementsByTagName("form")
 					' Every form in the document is wrapped and classified, not just the forms
 					' that hold the password input.
@@ -76,6 +79,7 @@ Namespace AutomaticLogin
 					If form IsNot Nothing Then
 						Dim iForm As New InputsForm(form)
 						m_FormsList.Add(iForm)
+						docForms.Add(iForm)
 					End If
 				Next fe
 
@@ -85,8 +89,8 @@ Namespace AutomaticLogin
 				Dim loginForms As New List(Of InputsForm)()
 				' This first pass runs only when there are two or more forms. Its result only
 				' decides the hasLoginForm flag passed to the second pass.
-				If m_FormsList.Count > 1 Then
-					For Each iForm As InputsForm In m_FormsList
+				If docForms.Count > 1 Then
+					For Each iForm As InputsForm In docForms
 						If iForm.GetFormType(False, False) = InputFormType.Login Then
 							loginForms.Add(iForm)
 						End If
@@ -95,12 +99,12 @@ Namespace AutomaticLogin
 
 				'In order to find the form which is for registration, if its more then one form we can eliminate
 				'iForm.GetFormType(), by passing the value of loginForms.Count>0
-				If m_FormsList.Count <> 0 Then
+				If docForms.Count <> 0 Then
 					' The second pass classifies every form, knowing whether a login form exists.
 					' A form found in the first pass and classed Login again is added a second
 					' time, which does not change the fewest-inputs pick below.
 					Dim hasLoginForm As Boolean = loginForms.Count > 0
-					For Each iForm As InputsForm In m_FormsList
+					For Each iForm As InputsForm In docForms
 						If iForm.GetFormType(hasLoginForm) = InputFormType.Register Then
 							m_RegistrationForms.Add(iForm)
 						ElseIf iForm.GetFormType(hasLoginForm) = InputFormType.ChangePassword Then
@@ -210,7 +214,7 @@ Namespace AutomaticLogin
 				'Add the prefix WWW if it hasn't been added
 				Dim url As String = uri.Authority
 				url = "http://" & url
-				If (Not IsSuffix(split(1))) AndAlso (Not url.ToLower().StartsWith("http://www.")) Then
+				If split.Length > 1 AndAlso (Not IsSuffix(split(1))) AndAlso (Not url.ToLower().StartsWith("http://www.")) Then
 					url = url.Replace("http://" & split(0), "http://www")
 				End If
 				d.LoginInfo.URL = url

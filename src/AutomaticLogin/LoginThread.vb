@@ -106,8 +106,7 @@ Class LoginThread
     End Sub
 
     ''' <summary>
-    ''' Only raises the flag. The detection itself runs on the worker thread at its next 500 ms
-    ''' tick.
+    ''' Only raises the flag. The worker thread starts the detection at its next 500 ms tick.
     ''' </summary>
     Public Sub OnDucomentComplete()
         SyncLock Me
@@ -145,7 +144,7 @@ Class LoginThread
                 Thread.Sleep(500)
 
                 If IsSignaled Then
-                    m_Document = m_Explorer.Document
+                    m_Document = m_Parent.Invoke(New Func(Of Object)(Function() m_Explorer.Document))
 
                     ' The signal is already consumed here. A page loaded while the user is logged
                     ' out and has declined the prompt is therefore never checked, even after a
@@ -394,20 +393,22 @@ Class LoginThread
     End Sub
 
     ''' <summary>
-    ''' Any exception here is swallowed without a log or a message.
+    ''' Any exception here is logged, as in OnLoginFormSubmit.
     ''' </summary>
     Private Sub OnRegisterFormSubmit(ByVal iForm As InputsForm)
         Try
             If BaseMessageBox.Show("Do you want IxreTra Toolbar to remember this" & vbLf & "login information for you for next times ?", "Registration Detected !", MessageBoxButtons.YesNo) = DialogResult.Yes Then
                 BuildNewLogin(iForm, True)
             End If
-        Catch
+        Catch ex As Exception
+            Logger.[Error]("Failure in OnRegisterFormSubmit", ex)
         End Try
     End Sub
 
     ''' <summary>
-    ''' Acts only when an entry was detected earlier. The argument is not read. The stored password
-    ''' is persisted only when ChangePassword reports success.
+    ''' Acts only when an entry was detected earlier. The argument is the submitted InputsForm. The
+    ''' stored password is persisted only when ChangePassword reports success; a remapped clone is
+    ''' copied into its stored entry first, as OnLoginFormSubmit does.
     ''' </summary>
     Private Sub OnChangePasswordFormSubmit(ByVal sender As Object)
         Try
@@ -415,28 +416,35 @@ Class LoginThread
                 Dim answer As DialogResult = BaseMessageBox.Show("Do you want to change the password for : " & m_LastDetectedLoginInfo.Caption & " ?", "Password Change", MessageBoxButtons.YesNo)
 
                 If answer = DialogResult.Yes Then
-                    If ChangePassword() Then
+                    If ChangePassword(CType(sender, InputsForm)) Then
+                        If m_LastDetectedLoginInfo.IsClone Then
+                            Dim existing As LoginInfo = AutoLoginManager.Instance.LoginInfos.GetExactLoginInfo(m_LastDetectedLoginInfo.URL, m_LastDetectedLoginInfo.Caption)
+                            If existing IsNot Nothing Then
+                                existing.DeSerializeXml(m_LastDetectedLoginInfo.SerializeXml())
+                            End If
+                        End If
                         AutoLoginManager.Instance.SaveLoginInfo()
                     Else
                         BaseMessageBox.Show("Failed to change password of '" & m_LastDetectedLoginInfo.Caption & "' !")
                     End If
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            Logger.[Error]("Failure in OnChangePasswordFormSubmit", ex)
+            BaseMessageBox.Show("Failed to change password of '" & m_LastDetectedLoginInfo.Caption & "' !")
         End Try
     End Sub
 
     ''' <summary>
-    ''' Reads the distinct filled password values, in document order, from the first detected
-    ''' change-password form. An empty list throws, and the caller's Catch absorbs it. The last
-    ''' input whose id starts with "password" is the one edited. Whichever of the first two values
+    ''' Reads the distinct filled password values, in document order, from the submitted form. The
+    ''' last input whose id starts with "password" is the one edited. Whichever of the first two values
     ''' equals the stored one is the old password, and the other becomes the new one. For example,
     ''' stored "a" with a form holding "a", "b", "b" gives values [a, b] and stores "b". The order
     ''' [b, a] also gives "b".
     ''' </summary>
-    Private Function ChangePassword() As Boolean
+    Private Function ChangePassword(ByVal iForm As InputsForm) As Boolean
         Dim values As List(Of String) = New List(Of String)()
-        Dim htmlForm As HTMLFormElement = m_ChangePasswordForms(0).Form
+        Dim htmlForm As HTMLFormElement = iForm.Form
         Dim inputElement As HTMLInputElement
         Dim passwordInput As LoginInput
 
@@ -525,7 +533,8 @@ Class LoginThread
     ''' <summary>
     ''' Tries detection up to 10 times, waiting 500 ms before each try (1 s more after a failure),
     ''' and stops at the first try that finds any form. ListenToFormSubmit and the two detection
-    ''' handlers then run on this worker thread, not through Invoke.
+    ''' handlers then run on the parent's thread through Invoke too, as they touch MSHTML objects
+    ''' and open dialogs.
     ''' </summary>
     Public Sub CheckForPasswordInput()
         SetPrevRecognizedInputs()
@@ -550,14 +559,14 @@ Class LoginThread
                     End If
 
                     If IxreTraToolbar.LoggedIn Then
-                        ListenToFormSubmit()
+                        m_Parent.Invoke(New ThreadStart(AddressOf ListenToFormSubmit))
 
                         If (m_LoginForms.Count > 0) Then
-                            OnLoginFormDetection()
+                            m_Parent.Invoke(New ThreadStart(AddressOf OnLoginFormDetection))
                         End If
 
                         If m_ChangePasswordForms.Count > 0 Then
-                            OnChangePasswordDetection()
+                            m_Parent.Invoke(New ThreadStart(AddressOf OnChangePasswordDetection))
                         End If
                     End If
 
@@ -841,21 +850,22 @@ Class LoginThread
 
     ''' <summary>
     ''' Builds a clone of the chosen stored entry and renames its input ids to fit the first login
-    ''' form on this page. With several entries the chooser must return OK, otherwise the result is
-    ''' Nothing. A form with no password field also gives Nothing.
+    ''' form on this page. With several entries the user's previous choice wins if it is among them,
+    ''' else the chooser must return OK, otherwise the result is Nothing. A form with no password
+    ''' field also gives Nothing.
     ''' </summary>
     Private Function GetHuristicInputs(ByVal matchingLogins As List(Of LoginInfo)) As LoginInfo
         Dim xml As String = Nothing
         If matchingLogins.Count > 1 Then
             If (m_LinkSelectionForm.LastSelected IsNot Nothing) AndAlso matchingLogins.Contains(m_LinkSelectionForm.LastSelected) Then
                 xml = m_LinkSelectionForm.LastSelected.SerializeXml()
-            End If
-
-            m_LinkSelectionForm.[Set](matchingLogins)
-            If m_LinkSelectionForm.Span > 1 AndAlso m_LinkSelectionForm.ShowDialog() = DialogResult.OK Then
-                xml = matchingLogins(m_LinkSelectionForm.LinkIndex).SerializeXml()
             Else
-                Return Nothing
+                m_LinkSelectionForm.[Set](matchingLogins)
+                If m_LinkSelectionForm.Span > 1 AndAlso m_LinkSelectionForm.ShowDialog() = DialogResult.OK Then
+                    xml = matchingLogins(m_LinkSelectionForm.LinkIndex).SerializeXml()
+                Else
+                    Return Nothing
+                End If
             End If
         Else
             xml = matchingLogins(0).SerializeXml()
@@ -894,7 +904,7 @@ Class LoginThread
         For Each lInput As LoginInput In info2.LoginInputs
             ' Ids are matched by a "text" prefix, ignoring case. Each takes the nearest found text
             ' key, so two saved inputs can map to the same key. With no text boxes found, an id
-            ' becomes Nothing.
+            ' keeps its saved value.
             If lInput.inputId.ToLower().StartsWith("text") Then
                 existingTextInputs.Add(lInput)
             End If
@@ -903,7 +913,9 @@ Class LoginThread
         Dim bestMatch As String
         For Each lInput As LoginInput In existingTextInputs
             bestMatch = Me.FindBestMatch(lInput, foundTextBoxes)
-            lInput.inputId = bestMatch
+            If bestMatch IsNot Nothing Then
+                lInput.inputId = bestMatch
+            End If
         Next
 
         Return info2

@@ -94,7 +94,9 @@ Namespace Forms
 
 			d.TopMost = topMost
 			If modal Then
-				Return d.ShowDialog()
+				Using d
+					Return d.ShowDialog()
+				End Using
 			Else
 				' A non-modal box returns OK at once without waiting, so that result says nothing
 				' about what the user pressed.
@@ -108,8 +110,9 @@ Namespace Forms
 		''' <param name="message"></param>
 		''' <param name="caption"></param>
 		Public Shared Overloads Function Show(ByVal message As String, ByVal caption As String) As DialogResult
-			Dim d As New BaseMessageBox(message, caption, MessageBoxButtons.OK)
-			Return d.ShowDialog()
+			Using d As New BaseMessageBox(message, caption, MessageBoxButtons.OK)
+				Return d.ShowDialog()
+			End Using
 		End Function
 		''' <summary>
 		''' Returns the dialog result
@@ -117,8 +120,9 @@ Namespace Forms
 		''' <param name="message"></param>
 		''' <param name="caption"></param>
 		Public Shared Overloads Function Show(ByVal message As String, ByVal caption As String, ByVal buttons As MessageBoxButtons) As DialogResult
-			Dim d As New BaseMessageBox(message, caption, buttons)
-			Return d.ShowDialog()
+			Using d As New BaseMessageBox(message, caption, buttons)
+				Return d.ShowDialog()
+			End Using
 		End Function
 
 		#End Region

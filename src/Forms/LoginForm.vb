@@ -49,7 +49,7 @@ Partial Public Class LoginForm
 
             ShowLogin(True)
             Dim myThread As New System.Threading.Thread(AddressOf LoginStart)
-            myThread.Start()
+            myThread.Start(textPassword.Text)
             timer1.Enabled = True
         End Sub
 
@@ -66,10 +66,11 @@ Partial Public Class LoginForm
         End Sub
 
         ''' <summary>
-        ''' Runs on the worker thread started by the Login click.
+        ''' Runs on the worker thread started by the Login click, with the password that the click
+        ''' read from its text box.
         ''' </summary>
-        Private Sub LoginStart()
-            m_LoginRes = Managers.AutoLoginManager.Instance.LoadInfo(textPassword.Text, m_File, m_IsRemote)
+        Private Sub LoginStart(ByVal password As Object)
+            m_LoginRes = Managers.AutoLoginManager.Instance.LoadInfo(CStr(password), m_File, m_IsRemote)
         End Sub
 
         ''' <summary>

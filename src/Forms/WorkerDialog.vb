@@ -1,6 +1,6 @@
 Namespace Forms
 ''' <summary>
-''' A dialog that LoginThread opens from its worker thread. Span tells how long ago it last closed.
+''' A dialog that LoginThread opens on the toolbar's thread. Span tells how long ago it last closed.
 ''' </summary>
 Public Class WorkerDialog
     Inherits StyledForms.BaseForm
@@ -9,16 +9,6 @@ Public Class WorkerDialog
     ''' When the form last closed; MinValue before it was first shown.
     ''' </summary>
     Private m_LastClosed As DateTime = DateTime.MinValue
-
-    ''' <summary>
-    ''' The dialog runs on the thread of the program's first window, when there is one.
-    ''' </summary>
-    Public Shadows Function ShowDialog() As DialogResult
-        If Application.OpenForms.Count > 0 AndAlso Application.OpenForms(0).InvokeRequired Then
-            Return CType(Application.OpenForms(0).Invoke(New Func(Of DialogResult)(AddressOf MyBase.ShowDialog)), DialogResult)
-        End If
-        Return MyBase.ShowDialog()
-    End Function
 
     ''' <summary>
     ''' Seconds since the form last closed.

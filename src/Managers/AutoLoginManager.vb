@@ -108,11 +108,12 @@ Public Class AutoLoginManager
 
     ''' <summary>
     ''' Changes the master password and saves the profile under the new one. False, with nothing
-    ''' changed, for a wrong current password or when the profile could not be saved.
+    ''' changed, for a wrong current password, when the service refused the change, or when the
+    ''' profile could not be saved.
     ''' </summary>
     Public Function ChangePassword(ByVal oldPassword As String, ByVal newPassword As String) As Boolean
         If Not CheckPassword(oldPassword) Then Return False
-        If m_IsRemote Then RemoteStorage.ChangePassword(m_Source, oldPassword, newPassword)
+        If m_IsRemote AndAlso RemoteStorage.ChangePassword(m_Source, oldPassword, newPassword).ToLower() <> "ok" Then Return False
         m_Password = newPassword
         If SaveLoginInfo() Then Return True
         m_Password = oldPassword

@@ -63,12 +63,13 @@ Public Class LocalConfiguration
 
     Public Property RegistryMode() As String
         Get
-            Dim key = Me.RegistryRoot
-            Try
-                Return key.GetValue("Mode").ToString()
-            Catch
-                Return Nothing
-            End Try
+            Using key = Me.RegistryRoot
+                Try
+                    Return key.GetValue("Mode").ToString()
+                Catch
+                    Return Nothing
+                End Try
+            End Using
         End Get
         Set(ByVal value As String)
             Using key = Me.RegistryRoot

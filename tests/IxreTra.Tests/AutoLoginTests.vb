@@ -25,7 +25,10 @@ Public Class AutoLoginTests
     Public Sub SavedLoginIsFilledWhenItsPageLoads()
         Dim url As String = Page("http://fill.example/login.html", LoginForm)
         Using b = LoggedInBrowser(url, Login("Fill", url, "text_user", "bob", "password_pass", "pw1"))
+            Dim fillThread As Threading.Thread = Nothing
+            AddHandler CType(Input(b, "pass"), mshtml.HTMLInputElementClass).ValueChanged, Sub(s, e) fillThread = Threading.Thread.CurrentThread
             WaitFor(Function() Input(b, "pass").value = "pw1")
+            Assert.Same(Threading.Thread.CurrentThread, fillThread)
             Assert.Equal("bob", Input(b, "user").value)
             WaitFor(Function() Find(Of TextBox)(b, "input_user").Text = "bob")
         End Using
@@ -86,7 +89,12 @@ Public Class AutoLoginTests
             Assert.Equal("gus", Input(b, "login_name").value)
             Assert.Equal("", Input(b, "remember").value)
             WaitFor(Function() notice IsNot Nothing)
-            Assert.Equal("text_loginname", saved.LoginInputs(0).inputId)
+            Assert.Equal("text_loginname", AutoLoginManager.Instance.LoginInfos.Single().LoginInputs(0).inputId)
+
+            b.Browser.Navigate(Page("http://guess.example/password.html", "<form><input type='password' name='old'><input type='password' name='new'><input type='password' name='confirm'></form>"))
+            WaitFor(Function() Input(b, "old").value = "pw4")
+            SubmitPasswordChange(b, "new", "pw5", "confirm", "pw5")
+            Assert.Equal("pw5", AutoLoginManager.Instance.LoginInfos.Single().LoginInputs.First(Function(i) i.inputId.StartsWith("password")).val)
         End Using
     End Sub
 
@@ -123,30 +131,59 @@ Public Class AutoLoginTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Types into the page's boxes: name, value, name, value...
+    ''' </summary>
+    Private Sub FillAll(ByVal b As Browser.BrowserForm, ByVal fields As String())
+        For i As Integer = 0 To fields.Length - 1 Step 2
+            Fill(b, fields(i), fields(i + 1))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Fills the page's boxes, submits, and records the form as a registration.
+    ''' </summary>
+    Private Sub SubmitRegistration(ByVal b As Browser.BrowserForm, ByVal ParamArray fields As String())
+        FillAll(b, fields)
+        OnForm(Of SelectFormTypeForm)(Sub(f) Click(f, "buttonOK"))
+        OnMessage("buttonYes")
+        OnForm(Of RecordLoginInfoForm)(Sub(f) Click(f, "buttonOK"))
+        OnMessage()
+        Submit(b)
+    End Sub
+
     <Fact>
     Public Sub RegistrationIsRecordedAndBecomesALoginAtItsFirstFill()
         Dim register As String = Page("http://www.reg.example/signup.html", "<form><input type='text' name='user'><input type='text' name='mail'><input type='password' name='pass'><input type='password' name='pass2'></form>")
         Dim login As String = Page("http://members.reg.example/login.html", LoginForm)
         Using b = LoggedInBrowser(register)
             Pause(1.5)
-            Fill(b, "user", "rita")
-            Fill(b, "mail", "rita@reg.example")
-            Fill(b, "pass", "pw6")
-            Fill(b, "pass2", "pw6")
-            OnForm(Of SelectFormTypeForm)(Sub(f) Click(f, "buttonOK"))
-            OnMessage("buttonYes")
-            OnForm(Of RecordLoginInfoForm)(Sub(f) Click(f, "buttonOK"))
-            OnMessage()
-            Submit(b)
+            SubmitRegistration(b, "user", "rita", "mail", "rita@reg.example", "pass", "pw6", "pass2", "pw6")
             Dim info As Profile.LoginInfo = AutoLoginManager.Instance.LoginInfos.Single()
             Assert.Equal("true", info.IsRegister)
             Assert.Equal("http://www.reg.example", info.URL)
+
+            b.Browser.Navigate(Page("http://intranet/signup.html", "<form><input type='text' name='user'><input type='password' name='pass'><input type='password' name='pass2'></form>"))
+            Pause(1.5)
+            AllowSubmit(b)
+            SubmitRegistration(b, "user", "ida", "pass", "pw7", "pass2", "pw7")
+            Assert.Equal("http://intranet", AutoLoginManager.Instance.LoginInfos.Last().URL)
 
             b.Browser.Navigate(login)
             WaitFor(Function() Input(b, "pass").value = "pw6")
             WaitFor(Function() info.IsRegister = "false")
             Assert.Equal(login, info.URL)
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' Fills the page's boxes, submits, and agrees to change the saved password.
+    ''' </summary>
+    Private Sub SubmitPasswordChange(ByVal b As Browser.BrowserForm, ByVal ParamArray fields As String())
+        AllowSubmit(b)
+        FillAll(b, fields)
+        OnMessage("buttonYes")
+        Submit(b)
     End Sub
 
     <Fact>
@@ -158,12 +195,14 @@ Public Class AutoLoginTests
             b.Browser.Navigate(change)
             WaitFor(Function() Input(b, "oldpass").value = "old2")
             Assert.Equal("", Input(b, "newpass").value)
-            AllowSubmit(b)
-            Fill(b, "newpass", "new2")
-            Fill(b, "confirm", "new2")
-            OnMessage("buttonYes")
-            Submit(b)
+            SubmitPasswordChange(b, "newpass", "new2", "confirm", "new2")
             Assert.Equal("new2", AutoLoginManager.Instance.LoginInfos(0).LoginInputs(1).val)
+
+            ' A change form taken for a registration at detection, with its old and new passwords.
+            b.Browser.Navigate(Page("http://change.example/account.html", "<form><input type='text' name='user'><input type='password' name='old'><input type='password' name='new'></form>"))
+            Pause(1.5)
+            SubmitPasswordChange(b, "old", "new2", "new", "new3")
+            Assert.Equal("new3", AutoLoginManager.Instance.LoginInfos(0).LoginInputs(1).val)
         End Using
     End Sub
 

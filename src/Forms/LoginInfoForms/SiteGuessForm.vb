@@ -1,33 +1,21 @@
 Imports IxreTra.Profile
-Imports System.Threading
 
 Namespace Forms.LoginInfoForms
 ''' <summary>
-''' Tells, without blocking, that a login was filled on this page by guessing its fields. Set may
-''' come from a worker thread: the notice is shown on the thread that created the form.
+''' Tells, without blocking, that a login was filled on this page by guessing its fields.
 ''' </summary>
 Partial Public Class SiteGuessForm
     Inherits StyledForms.BaseForm
 
-    Private m_Context As SynchronizationContext
     Private m_Info As LoginInfo
 
     Public Sub New()
         InitializeComponent()
-        m_Context = SynchronizationContext.Current
     End Sub
 
     Public Sub [Set](ByVal caption As String, ByVal info As LoginInfo)
         m_Info = info
-        If m_Context Is Nothing Then
-            ShowNotice(caption)
-        Else
-            m_Context.Post(AddressOf ShowNotice, caption)
-        End If
-    End Sub
-
-    Private Sub ShowNotice(ByVal caption As Object)
-        labelText.Text = "The login information of '" & CStr(caption) & "' was filled in" & vbCrLf & "on this page by guessing its fields."
+        labelText.Text = "The login information of '" & caption & "' was filled in" & vbCrLf & "on this page by guessing its fields."
         Show()
     End Sub
 

@@ -193,7 +193,7 @@ Partial Class EditLoginInfoForm
         '
         'EditLoginInfoForm
         '
-        Me.AcceptButton = Me.buttonCancel
+        Me.AcceptButton = Me.buttonApply
         Me.ClientSize = New System.Drawing.Size(465, 369)
         Me.Controls.Add(Me.checkPrompt)
         Me.Controls.Add(Me.label6)
