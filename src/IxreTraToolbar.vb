@@ -228,11 +228,6 @@ Partial Public Class IxreTraToolbar
     ''' One LogLink a saved login: in a drop-down for each of its groups, or on the bar itself.
     ''' </summary>
     Public Sub SetAllLogLinks()
-        If InvokeRequired Then
-            Invoke(New MethodInvoker(AddressOf SetAllLogLinks))
-            Return
-        End If
-
         For Each item As ToolStripItem In m_LogLinks
             toolStrip1.Items.Remove(item)
         Next

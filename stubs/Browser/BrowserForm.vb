@@ -75,7 +75,7 @@ Public Class BrowserForm
     End Sub
 
     ''' <summary>
-    ''' A text box bound both ways to the input's DOM value; a value set from another thread shows.
+    ''' A text box bound both ways to the input's DOM value.
     ''' </summary>
     Private Sub AddInput(ByVal input As HTMLInputElementClass, ByVal indent As String)
         AddLabel(indent & If(input.name <> "", input.name, input.id), False)
@@ -86,12 +86,7 @@ Public Class BrowserForm
         If input.type = "password" Then box.PasswordChar = "*"c
         AddHandler box.TextChanged, Sub(s, a) input.value = box.Text
         AddHandler input.ValueChanged, Sub(s, a)
-                                           If box.IsDisposed Then Return
-                                           If box.InvokeRequired Then
-                                               box.BeginInvoke(New MethodInvoker(Sub() box.Text = input.value))
-                                           Else
-                                               box.Text = input.value
-                                           End If
+                                           If Not box.IsDisposed Then box.Text = input.value
                                        End Sub
         panelPage.Controls.Add(box)
     End Sub

@@ -134,7 +134,7 @@ Namespace mshtml
 
         Private m_Value As String
 
-        ''' <summary>Raised on every change of value, from whichever thread made it.</summary>
+        ''' <summary>Raised on every change of value.</summary>
         Public Event ValueChanged As EventHandler
 
         Public Sub New(ByVal node As HtmlNode, ByVal document As HTMLDocumentClass)
