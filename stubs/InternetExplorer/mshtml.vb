@@ -9,7 +9,6 @@ Imports HtmlAgilityPack
 Namespace mshtml
 
     Public Interface IHTMLElement
-        ReadOnly Property tagName() As String
     End Interface
 
     Public Interface IHTMLElement2
@@ -20,20 +19,17 @@ Namespace mshtml
 
     Public Interface IHTMLElementCollection
         Inherits IEnumerable
-        ReadOnly Property length() As Integer
     End Interface
 
     Public Interface HTMLInputElement
-        Property type() As String
+        ReadOnly Property type() As String
         Property value() As String
-        Property name() As String
-        Property id() As String
+        ReadOnly Property name() As String
+        ReadOnly Property id() As String
         Property title() As String
     End Interface
 
     Public Interface HTMLFormElement
-        Property name() As String
-        Property action() As String
         Function getElementsByTagName(ByVal v As String) As IHTMLElementCollection
     End Interface
 
@@ -63,12 +59,6 @@ Namespace mshtml
             m_Items = items
         End Sub
 
-        Public ReadOnly Property length() As Integer Implements IHTMLElementCollection.length
-            Get
-                Return m_Items.Count
-            End Get
-        End Property
-
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
             Return m_Items.GetEnumerator()
         End Function
@@ -89,12 +79,6 @@ Namespace mshtml
             Me.Node = node
             m_Document = document
         End Sub
-
-        Public ReadOnly Property tagName() As String Implements IHTMLElement.tagName
-            Get
-                Return Node.Name.ToUpper()
-            End Get
-        End Property
 
         Public Function attachEvent(ByVal [event] As String, ByVal pdisp As Object) As Boolean Implements IHTMLElement2.attachEvent
             If Not m_Handlers.ContainsKey([event]) Then m_Handlers([event]) = New List(Of Object)
@@ -142,14 +126,11 @@ Namespace mshtml
             m_Value = Attr("value")
         End Sub
 
-        Public Property type() As String Implements HTMLInputElement.type
+        Public ReadOnly Property type() As String Implements HTMLInputElement.type
             Get
                 Dim t As String = Attr("type").ToLower()
                 Return If(t = "", "text", t)
             End Get
-            Set(ByVal value As String)
-                Node.SetAttributeValue("type", value)
-            End Set
         End Property
 
         Public Property value() As String Implements HTMLInputElement.value
@@ -163,22 +144,16 @@ Namespace mshtml
             End Set
         End Property
 
-        Public Property name() As String Implements HTMLInputElement.name
+        Public ReadOnly Property name() As String Implements HTMLInputElement.name
             Get
                 Return Attr("name")
             End Get
-            Set(ByVal value As String)
-                Node.SetAttributeValue("name", value)
-            End Set
         End Property
 
-        Public Property id() As String Implements HTMLInputElement.id
+        Public ReadOnly Property id() As String Implements HTMLInputElement.id
             Get
                 Return Attr("id")
             End Get
-            Set(ByVal value As String)
-                Node.SetAttributeValue("id", value)
-            End Set
         End Property
 
         Public Property title() As String Implements HTMLInputElement.title
@@ -199,33 +174,15 @@ Namespace mshtml
             MyBase.New(node, document)
         End Sub
 
-        Public Property name() As String Implements HTMLFormElement.name
+        Public ReadOnly Property name() As String
             Get
                 Return Attr("name")
             End Get
-            Set(ByVal value As String)
-                Node.SetAttributeValue("name", value)
-            End Set
-        End Property
-
-        Public Property action() As String Implements HTMLFormElement.action
-            Get
-                Return Attr("action")
-            End Get
-            Set(ByVal value As String)
-                Node.SetAttributeValue("action", value)
-            End Set
         End Property
 
         Public Function getElementsByTagName1(ByVal v As String) As IHTMLElementCollection Implements HTMLFormElement.getElementsByTagName
             Return getElementsByTagName(v)
         End Function
-
-        Public ReadOnly Property Document() As HTMLDocumentClass
-            Get
-                Return m_Document
-            End Get
-        End Property
 
         ''' <summary>The inputs that a submit sends, url-encoded as a browser posts them.</summary>
         Public Function PostData() As String
@@ -238,8 +195,8 @@ Namespace mshtml
 
         ''' <summary>Where the form goes: its action against the page's address, or the page itself.</summary>
         Public Function ActionUrl() As String
-            If action = "" Then Return m_Document.url
-            Return New Uri(New Uri(m_Document.url), action).ToString()
+            If Attr("action") = "" Then Return m_Document.url
+            Return New Uri(New Uri(m_Document.url), Attr("action")).ToString()
         End Function
     End Class
 
