@@ -5,10 +5,7 @@ Namespace Forms
 Public Class Step1Form
     Implements IWizardStep
 
-    Private m_Data As WizardData
-
     Public Sub New(ByVal data As WizardData)
-        m_Data = data
         InitializeComponent()
     End Sub
 

@@ -7,14 +7,11 @@ Namespace Forms.LoginInfoForms
 Partial Public Class SiteGuessForm
     Inherits StyledForms.BaseForm
 
-    Private m_Info As LoginInfo
-
     Public Sub New()
         InitializeComponent()
     End Sub
 
     Public Sub [Set](ByVal caption As String, ByVal info As LoginInfo)
-        m_Info = info
         labelText.Text = "The login information of '" & caption & "' was filled in" & vbCrLf & "on this page by guessing its fields."
         Show()
     End Sub
