@@ -64,7 +64,8 @@ Public Module Program
         End If
 
         Dim data As Byte() = Encoding.UTF8.GetBytes(answer)
-        Dim head As Byte() = Encoding.ASCII.GetBytes("HTTP/1.1 200 OK" & vbCrLf & "Content-Type: " & contentType & vbCrLf & "Content-Length: " & data.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
+        ' A client that goes through a proxy reads Proxy-Connection, not Connection, before it reuses a socket.
+        Dim head As Byte() = Encoding.ASCII.GetBytes("HTTP/1.1 200 OK" & vbCrLf & "Content-Type: " & contentType & vbCrLf & "Content-Length: " & data.Length & vbCrLf & "Connection: close" & vbCrLf & "Proxy-Connection: close" & vbCrLf & vbCrLf)
         stream.Write(head, 0, head.Length)
         stream.Write(data, 0, data.Length)
     End Sub
