@@ -93,9 +93,8 @@ Public Class Step2Form
                 Return False
             End If
             ' EmailInUse also returns True when the server cannot be reached, so a communication
-            ' failure blocks this step just as a taken email does.
+            ' failure blocks this step just as a taken email does; it sets labelMsg's text to the reason.
             If (Me.EmailInUse()) Then
-                Me.labelMsg.Text = "Email already in use by IxreTra !"
                 Me.labelMsg.Visible = True
                 m_Data.User = Nothing
                 Return False
@@ -131,9 +130,10 @@ Public Class Step2Form
 
             ' The whole response body must equal "exist" exactly and case-sensitively. Any other
             ' reply counts as not in use.
+            If (ret = "exist") Then Me.labelMsg.Text = "Email already in use by IxreTra !"
             Return (ret = "exist")
         Catch
-            MessageBox.Show("Communication Error !")
+            Me.labelMsg.Text = "Communication Error !"
             Return True
         Finally
             ' Closing the reader here also closes the response stream, on success and on error

@@ -114,7 +114,6 @@ Public Class Wizard2
       End If
 
       If (EmailInUse()) Then
-        ShowError("Email already in use !")
         Return
       End If
     End If
@@ -184,8 +183,8 @@ Public Class Wizard2
 
   ''' <summary>
   ''' The address is escaped with Uri.EscapeDataString before it goes into the query, and only a
-  ''' reply body of exactly exist counts as taken. Any exception shows a message box and returns
-  ''' True, so creation is blocked rather than allowed when the server cannot be reached.
+  ''' reply body of exactly exist counts as taken. Any exception shows a communication error and
+  ''' returns True, so creation is blocked rather than allowed when the server cannot be reached.
   ''' </summary>
   Private Function EmailInUse() As Boolean
     Dim sr As StreamReader = Nothing
@@ -193,9 +192,10 @@ Public Class Wizard2
       Dim webRequest As System.Net.WebRequest = System.Net.WebRequest.Create("http://www.ixretra.example/WS/CheckUser.php?user=" & Uri.EscapeDataString(textEmail.Text))
       sr = New StreamReader(webRequest.GetResponse().GetResponseStream())
       Dim response As String = sr.ReadToEnd()
+      If (response = "exist") Then ShowError("Email already in use !")
       Return response = "exist"
     Catch
-      MessageBox.Show("Communication Error !")
+      ShowError("Communication Error !")
       Return True
     Finally
       If (Not sr Is Nothing) Then
