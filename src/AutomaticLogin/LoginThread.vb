@@ -320,8 +320,8 @@ Class LoginThread
 
     ''' <summary>
     ''' Matches by reference against the detected forms. It returns Nothing for an unknown form, and
-    ''' callers handle that case: CompareInputs2 is skipped and BuildValuesMap reads every login
-    ''' form instead.
+    ''' callers handle that case: CompareLastDetectedInputs is skipped and BuildValuesMap reads every
+    ''' login form instead.
     ''' </summary>
     Private Function GetInputsForm(ByVal htmlForm As HTMLFormElement) As InputsForm
         For Each candidate As InputsForm In m_FormsList
@@ -345,7 +345,7 @@ Class LoginThread
             Dim status As InputStatus = InputStatus.[New]
 
             If m_LastDetectedLoginInfo IsNot Nothing AndAlso iForm IsNot Nothing Then
-                status = CompareInputs2(iForm)
+                status = CompareLastDetectedInputs(iForm)
             End If
 
             Dim createNew As Boolean = False
@@ -377,8 +377,7 @@ Class LoginThread
                 If m_LastDetectedLoginInfo.IsClone Then
                     Dim existing As LoginInfo = AutoLoginManager.Instance.LoginInfos.GetExactLoginInfo(m_LastDetectedLoginInfo.URL, m_LastDetectedLoginInfo.Caption)
                     If existing IsNot Nothing Then
-                        Dim xml As String = m_LastDetectedLoginInfo.SerializeXml()
-                        existing.DeSerializeXml(xml)
+                        existing.DeSerializeXml(m_LastDetectedLoginInfo.SerializeXml())
                     End If
                 End If
 
@@ -406,17 +405,17 @@ Class LoginThread
     End Sub
 
     ''' <summary>
-    ''' Acts only when an entry was detected earlier. The argument is the submitted InputsForm. The
-    ''' stored password is persisted only when ChangePassword reports success; a remapped clone is
-    ''' copied into its stored entry first, as OnLoginFormSubmit does.
+    ''' Acts only when an entry was detected earlier. The stored password is persisted only when
+    ''' ChangePassword reports success; a remapped clone is copied into its stored entry first, as
+    ''' OnLoginFormSubmit does.
     ''' </summary>
-    Private Sub OnChangePasswordFormSubmit(ByVal sender As Object)
+    Private Sub OnChangePasswordFormSubmit(ByVal iForm As InputsForm)
         Try
             If m_LastDetectedLoginInfo IsNot Nothing Then
                 Dim answer As DialogResult = BaseMessageBox.Show("Do you want to change the password for : " & m_LastDetectedLoginInfo.Caption & " ?", "Password Change", MessageBoxButtons.YesNo)
 
                 If answer = DialogResult.Yes Then
-                    If ChangePassword(CType(sender, InputsForm)) Then
+                    If ChangePassword(iForm) Then
                         If m_LastDetectedLoginInfo.IsClone Then
                             Dim existing As LoginInfo = AutoLoginManager.Instance.LoginInfos.GetExactLoginInfo(m_LastDetectedLoginInfo.URL, m_LastDetectedLoginInfo.Caption)
                             If existing IsNot Nothing Then
@@ -553,7 +552,7 @@ Class LoginThread
 
                     ' Prompts, then ends this check. No filling or submit hooking happens for this
                     ' signal, even if the user logs in from the prompt.
-                    If Not IxreTraToolbar.LoggedIn AndAlso LoginThread.s_AskForLogin Then
+                    If Not IxreTraToolbar.LoggedIn AndAlso s_AskForLogin Then
                         m_Parent.Invoke(New ThreadStart(AddressOf PromptForLogin))
                         Return
                     End If
@@ -619,8 +618,7 @@ Class LoginThread
 
         Dim requestForm As RequestForLoginForm = New RequestForLoginForm()
         If requestForm.ShowDialog() = DialogResult.OK Then
-            Dim toolbar As IxreTraToolbar = CType(m_Parent, IxreTraToolbar)
-            toolbar.Login_Click(Nothing, Nothing)
+            CType(m_Parent, IxreTraToolbar).Login_Click(Nothing, Nothing)
             Return
         End If
 
@@ -656,7 +654,6 @@ Class LoginThread
         If info IsNot Nothing Then
             Dim doc As IHTMLDocument2
             Dim existing As LoginInfo
-            Dim xml As String
 
             ' IsRegister is a string flag. A matching registration entry becomes a normal login:
             ' the stored copy takes the document URL, including any query string, is set to
@@ -665,8 +662,7 @@ Class LoginThread
                 doc = TryCast(m_Document, IHTMLDocument2)
                 existing = AutoLoginManager.Instance.LoginInfos.GetExactLoginInfo(info.URL, info.Caption)
                 If existing IsNot Nothing Then
-                    xml = info.SerializeXml()
-                    existing.DeSerializeXml(xml)
+                    existing.DeSerializeXml(info.SerializeXml())
                     existing.URL = doc.url
                     existing.IsRegister = "false"
                     AutoLoginManager.Instance.SaveLoginInfo()
@@ -872,10 +868,10 @@ Class LoginThread
         End If
 
         'clone from existing
-        Dim info2 As LoginInfo = New LoginInfo()
+        Dim clone As LoginInfo = New LoginInfo()
         ' The clone flag makes OnLoginFormSubmit copy later edits back to the stored entry.
-        info2.IsClone = True
-        info2.DeSerializeXml(xml)
+        clone.IsClone = True
+        clone.DeSerializeXml(xml)
 
         Dim foundPasswords As List(Of String) = Me.m_LoginForms(0).PasswordKeys
 
@@ -884,7 +880,7 @@ Class LoginThread
         End If
 
         Dim existingPasswordInputs As List(Of LoginInput) = New List(Of LoginInput)()
-        For Each lInput As LoginInput In info2.LoginInputs
+        For Each lInput As LoginInput In clone.LoginInputs
             If lInput.inputId.StartsWith("password") Then
                 existingPasswordInputs.Add(lInput)
             End If
@@ -901,7 +897,7 @@ Class LoginThread
         Dim foundTextBoxes As List(Of String) = Me.m_LoginForms(0).TextKeys
 
         Dim existingTextInputs As List(Of LoginInput) = New List(Of LoginInput)()
-        For Each lInput As LoginInput In info2.LoginInputs
+        For Each lInput As LoginInput In clone.LoginInputs
             ' Ids are matched by a "text" prefix, ignoring case. Each takes the nearest found text
             ' key, so two saved inputs can map to the same key. With no text boxes found, an id
             ' keeps its saved value.
@@ -918,7 +914,7 @@ Class LoginThread
             End If
         Next
 
-        Return info2
+        Return clone
     End Function
 
     ''' <summary>
@@ -1124,7 +1120,7 @@ Class LoginThread
     ''' Walks the saved inputs in order, and the first one missing from the form (New) or holding a
     ''' different value (Changed) decides. Saved user "bob" with typed "bob2" gives Changed.
     ''' </summary>
-    Private Function CompareInputs2(ByVal loginForm As InputsForm) As InputStatus
+    Private Function CompareLastDetectedInputs(ByVal loginForm As InputsForm) As InputStatus
         Dim savedValue As String
         Dim currentValue As String
 
