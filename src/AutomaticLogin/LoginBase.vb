@@ -41,8 +41,7 @@ Namespace AutomaticLogin
 				If doc IsNot Nothing Then
 					DetectInputElements(doc)
 				End If
-			Catch ex As Exception
-				Dim str As String = ex.Message
+			Catch
 			End Try
 		End Sub
 
@@ -235,8 +234,8 @@ Namespace AutomaticLogin
 			' entry per CRLF-separated line. The lookup is an exact, case-sensitive match against
 			' those entries.
 			If s_Suffixes.Count = 0 Then
-				Dim roughGrid As String = ImageResources.Suffixes.Replace(vbCrLf, "|")
-				For Each suffix As String In roughGrid.Split("|"c)
+				Dim suffixList As String = ImageResources.Suffixes.Replace(vbCrLf, "|")
+				For Each suffix As String In suffixList.Split("|"c)
 					s_Suffixes.Add(suffix)
 				Next suffix
 			End If

@@ -22,12 +22,10 @@ Friend Class WebReader
         Dim totalStream As New IO.MemoryStream
         ' Read the contents of the response
         Dim c As Integer = readStream.Read(data, 0, 256)
-        Dim totalC As Integer = 0
 
         ' Read returns 0 at end of stream. A 600-byte body arrives as 256, 256, 88 and then 0.
         While 0 < c
             totalStream.Write(data, 0, c)
-            totalC += c
             c = readStream.Read(data, 0, 256)
         End While
 
