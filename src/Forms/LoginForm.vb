@@ -85,7 +85,7 @@ Partial Public Class LoginForm
                 Dim result As New List(Of String)()
                 result.Add(m_File)
 
-                For i As Integer = 0 To (3) - 1
+                For i As Integer = 0 To 2
                     If i < textEmail.AutoCompleteCustomSource.Count Then
                         Dim s As String = textEmail.AutoCompleteCustomSource(i).ToString()
                         If Not result.Contains(s) Then

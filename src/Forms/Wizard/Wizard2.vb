@@ -207,11 +207,11 @@ Public Class Wizard2
   ''' <summary>
   ''' Length alone decides: abcdef passes, abcde fails, and spaces count as characters.
   ''' </summary>
-  Private Function IsValisPassword(ByVal pin As String) As Boolean
-    If (String.IsNullOrEmpty(pin)) Then
+  Private Function IsValisPassword(ByVal password As String) As Boolean
+    If (String.IsNullOrEmpty(password)) Then
       Return False
     End If
-    If pin.Length < 6 Then
+    If password.Length < 6 Then
       Return False
     End If
     Return True
