@@ -78,9 +78,9 @@ Public Module Program
     ''' SOAP RPC: the body's element names the operation and its children are the arguments.
     ''' </summary>
     Private Function Soap(ByVal request As String) As String
-        Dim call1 As XElement = XElement.Parse(request).Descendants().First(Function(e) e.Name.LocalName = "Body").Elements().First()
-        Dim arg As Func(Of String, String) = Function(n) call1.Elements().First(Function(e) e.Name.LocalName = n).Value
-        Dim operation As String = call1.Name.LocalName
+        Dim rpcCall As XElement = XElement.Parse(request).Descendants().First(Function(e) e.Name.LocalName = "Body").Elements().First()
+        Dim arg As Func(Of String, String) = Function(n) rpcCall.Elements().First(Function(e) e.Name.LocalName = n).Value
+        Dim operation As String = rpcCall.Name.LocalName
         Dim result As String
         Dim user As XElement = FindUser(arg("user"))
 
