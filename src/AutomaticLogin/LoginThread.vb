@@ -13,8 +13,8 @@ Namespace AutomaticLogin
 ''' Background detector for one browser window. A worker thread sleeps until a signal arrives, then
 ''' reads the document and runs form detection on the parent control's thread through Invoke. It
 ''' fills stored logins, hooks form submits and turns those submits into save, update or
-''' password-change prompts. The form lists (m_LoginForms, m_FormsList and the rest) are not
-''' declared here, so they come from LoginBase.
+''' password-change prompts. The form lists (m_LoginForms, m_FormsList and the rest) are
+''' LoginBase's.
 ''' </summary>
 Class LoginThread
     Inherits LoginBase
