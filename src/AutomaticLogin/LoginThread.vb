@@ -371,15 +371,7 @@ Class LoginThread
             ElseIf modifyExisting Then
                 ModifyInputs(m_LastDetectedLoginInfo, valuesMap)
 
-                ' A clone from GetHuristicInputs carries input ids remapped to this page. Its XML
-                ' is copied into the stored entry found by URL and caption, so the remapped ids
-                ' are saved too.
-                If m_LastDetectedLoginInfo.IsClone Then
-                    Dim existing As LoginInfo = AutoLoginManager.Instance.LoginInfos.GetExactLoginInfo(m_LastDetectedLoginInfo.URL, m_LastDetectedLoginInfo.Caption)
-                    If existing IsNot Nothing Then
-                        existing.DeSerializeXml(m_LastDetectedLoginInfo.SerializeXml())
-                    End If
-                End If
+                CopyCloneToStoredEntry()
 
                 ' The toolbar links are refreshed before the entries are persisted.
                 CType(m_Parent, IxreTraToolbar).SetAllLogLinks()
@@ -416,12 +408,7 @@ Class LoginThread
 
                 If answer = DialogResult.Yes Then
                     If ChangePassword(iForm) Then
-                        If m_LastDetectedLoginInfo.IsClone Then
-                            Dim existing As LoginInfo = AutoLoginManager.Instance.LoginInfos.GetExactLoginInfo(m_LastDetectedLoginInfo.URL, m_LastDetectedLoginInfo.Caption)
-                            If existing IsNot Nothing Then
-                                existing.DeSerializeXml(m_LastDetectedLoginInfo.SerializeXml())
-                            End If
-                        End If
+                        CopyCloneToStoredEntry()
                         AutoLoginManager.Instance.SaveLoginInfo()
                     Else
                         BaseMessageBox.Show("Failed to change password of '" & m_LastDetectedLoginInfo.Caption & "' !")
@@ -965,6 +952,19 @@ Class LoginThread
 
         Return result
     End Function
+
+    ''' <summary>
+    ''' A clone from GetHuristicInputs carries input ids remapped to this page. Its XML is copied
+    ''' into the stored entry found by URL and caption, so the remapped ids are saved too.
+    ''' </summary>
+    Private Sub CopyCloneToStoredEntry()
+        If m_LastDetectedLoginInfo.IsClone Then
+            Dim existing As LoginInfo = AutoLoginManager.Instance.LoginInfos.GetExactLoginInfo(m_LastDetectedLoginInfo.URL, m_LastDetectedLoginInfo.Caption)
+            If existing IsNot Nothing Then
+                existing.DeSerializeXml(m_LastDetectedLoginInfo.SerializeXml())
+            End If
+        End If
+    End Sub
 
     ''' <summary>
     ''' True when every key of the first map is in the second, checked in one direction only. An
